@@ -189,4 +189,13 @@ Public NotInheritable Class CR3BackendConfigElement
             Me.Item("setDataFunction") = value
         End Set
     End Property
+
+    Public Property PostDataFunction() As String
+        Get
+            Return CType(Me.Item("postDataFunction"), String)
+        End Get
+        Set(value As String)
+            Me.Item("postDataFunction") = value
+        End Set
+    End Property
 End Class
