@@ -18,7 +18,7 @@ Public NotInheritable Class CLogonConfigElement
         m_Properties.Add(New ConfigurationProperty("title", GetType(String), Nothing, Nothing, New StringValidator(1), ConfigurationPropertyOptions.IsKey Or ConfigurationPropertyOptions.IsRequired))
         ' Type is required and must convert to a LogonType value. Subtype may be omitted.
         m_Properties.Add(New ConfigurationProperty("type", GetType(LogonType), Nothing, Nothing, Nothing, ConfigurationPropertyOptions.IsRequired))
-        m_Properties.Add(New ConfigurationProperty("subtype", GetType(LogonSubtype), Nothing, Nothing, Nothing, ConfigurationPropertyOptions.None))
+        m_Properties.Add(New ConfigurationProperty("subtype", GetType(LogonSubtype), LogonSubtype.None, Nothing, Nothing, ConfigurationPropertyOptions.None))
         m_Properties.Add(New ConfigurationProperty("user", GetType(String), Nothing, Nothing, Nothing, ConfigurationPropertyOptions.None))
         ' Id is required and must be at least one character long. It is not the key, so two
         ' settings may share an id.

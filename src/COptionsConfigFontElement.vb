@@ -58,8 +58,8 @@ Public NotInheritable Class COptionsConfigFontElement
                 Me.Item("style") = FontStyle.Regular
             Else
                 Me.Item("name") = value.Name
-                'size is stored in invariant culture
-                Me.Item("size") = value.Size.ToString(CultureInfo.InvariantCulture)
+                'size is stored as a Single, so no culture is involved until the file is written
+                Me.Item("size") = value.Size
                 Me.Item("style") = value.Style
             End If
         End Set

@@ -52,10 +52,7 @@ Public NotInheritable Class COptionsConfigSection
     <ConfigurationProperty("canUseEmptyCellsForAggregation")>
     Public ReadOnly Property CanUseEmptyCellsForAggregation() As CConfigBooleanFalseElement
         Get
-            Dim element As CConfigBooleanFalseElement = CType(Me.Item("canUseEmptyCellsForAggregation"), CConfigBooleanFalseElement)
-            element.Value = True
-
-            Return element
+            Return CType(Me.Item("canUseEmptyCellsForAggregation"), CConfigBooleanFalseElement)
         End Get
     End Property
 
@@ -169,8 +166,9 @@ Public NotInheritable Class COptionsConfigSection
         'canShowSystemMessages is obsolete, no exception for unrecognized element
 
         If String.Compare("canShowSystemMessages", elementName, StringComparison.InvariantCulture) = 0 Then
-            ' Returning True tells the framework that the element was handled, so files that
-            ' still carry it load without error.
+            ' The element is read past before True tells the framework that it was handled, so
+            ' files that still carry it load without error.
+            reader.Skip()
             Return True
         Else
             ' Any other unknown element goes to the base handling. The name match above is

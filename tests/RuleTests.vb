@@ -41,4 +41,44 @@ Public Class RuleTests
 
         Assert.Null(options.FixedFont.Value)
     End Sub
+
+    <Fact>
+    Public Sub ObsoleteOptionIsSkippedAndFalseFlagReadsFalse()
+        Dim config = Open(Write("<optionsSection><canShowSystemMessages value=""true"" />" &
+            "<canUseEmptyCellsForAggregation value=""false"" /><spaceText value=""-"" /></optionsSection>"))
+
+        Dim loading = Task.Run(Function() COptionsConfigSection.GetSection(config))
+
+        Assert.True(loading.Wait(TimeSpan.FromSeconds(20)), "optionsSection did not finish loading")
+        Assert.False(loading.Result.CanUseEmptyCellsForAggregation.Value)
+        Assert.Equal("-", loading.Result.SpaceText.Value)
+    End Sub
+
+    <Fact>
+    Public Sub FontSetUnderCommaDecimalCultureReadsBack()
+        Dim options = COptionsConfigSection.GetSection(Open(Write("<optionsSection />")))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            options.FixedFont.Value = New Drawing.Font("DejaVu Sans", 10.5F, Drawing.FontStyle.Bold)
+
+            Using font = options.FixedFont.Value
+                Assert.Equal(("DejaVu Sans", 10.5F, Drawing.FontStyle.Bold), (font.Name, font.Size, font.Style))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogonSettingWithoutSubtypeIsSavedAndLoadsAgain()
+        Dim path = Write("<logonSection><logonSettings><logonSetting title=""DEV"" type=""Server"" id=""D1"" user=""ANNA"" /></logonSettings></logonSection>")
+        Dim config = Open(path)
+        CLogonConfigSection.GetSection(config).LogonSettings.Cast(Of CLogonConfigElement)().Single().User = "BERT"
+        config.Save(ConfigurationSaveMode.Full)
+
+        Dim saved = CLogonConfigSection.GetSection(Open(path)).LogonSettings.Cast(Of CLogonConfigElement)().Single()
+
+        Assert.Equal(("BERT", LogonSubtype.None), (saved.User, saved.LogonSubtype))
+    End Sub
 End Class
