@@ -58,7 +58,7 @@ Public NotInheritable Class COptionsConfigFontElement
                 Me.Item("style") = FontStyle.Regular
             Else
                 Me.Item("name") = value.Name
-                'size is stored as a Single, so no culture is involved until the file is written
+                'size is stored as a Single, as the attribute is typed; the file gets it in invariant form
                 Me.Item("size") = value.Size
                 Me.Item("style") = value.Style
             End If
