@@ -1,6 +1,5 @@
 Imports System.Configuration
 Imports System.Drawing
-Imports System.Globalization
 Imports System.Runtime.InteropServices
 
 ''' <summary>
