@@ -38,15 +38,11 @@ Public NotInheritable Class COptionsConfigFontElement
             Dim fontSize As Single = CType(Me.Item("size"), Single)
             Dim fontStyleValue As FontStyle = CType(Me.Item("style"), FontStyle)
 
-            Dim resultFont As System.Drawing.Font
-
             If String.IsNullOrEmpty(fontName) Then
-                resultFont = Nothing
+                Return Nothing
             Else
-                resultFont = New System.Drawing.Font(fontName, fontSize, fontStyleValue)
+                Return New System.Drawing.Font(fontName, fontSize, fontStyleValue)
             End If
-
-            Return resultFont
         End Get
         Set(value As System.Drawing.Font)
             ' Nothing resets all three attributes to their defaults, so the getter returns
