@@ -25,11 +25,11 @@ Public NotInheritable Class CLoggerConfigAppendersElement
     ''' Returns the first appender whose name matches exactly, case included, or Nothing when
     ''' none does. The scan is linear over the collection.
     ''' </summary>
-    Public Function GetAppender(aAppendeName As String) As CLoggerConfigAppenderElement
-        Dim appender = DirectCast(Nothing, CLoggerConfigAppenderElement)
+    Public Function GetAppender(aAppenderName As String) As CLoggerConfigAppenderElement
+        Dim appender As CLoggerConfigAppenderElement = Nothing
 
         For Each current As CLoggerConfigAppenderElement In Me
-            If String.Compare(current.Name, aAppendeName, StringComparison.InvariantCulture) = 0 Then
+            If String.Compare(current.Name, aAppenderName, StringComparison.InvariantCulture) = 0 Then
                 appender = current
                 Exit For
             End If
