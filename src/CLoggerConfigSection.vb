@@ -23,6 +23,6 @@ Public NotInheritable Class CLoggerConfigSection
     ''' name the file registers for this section.
     ''' </summary>
     Public Shared Shadows Function GetSection(aConfiguration As System.Configuration.Configuration) As CLoggerConfigSection
-        Return CType(CConfigSection(Of CLoggerConfigSection).GetSection(aConfiguration, "loggerSection"), CLoggerConfigSection)
+        Return CConfigSection(Of CLoggerConfigSection).GetSection(aConfiguration, "loggerSection")
     End Function
 End Class

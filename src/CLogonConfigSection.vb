@@ -23,6 +23,6 @@ Public NotInheritable Class CLogonConfigSection
     ''' name the file registers for this section.
     ''' </summary>
     Public Shared Shadows Function GetSection(aConfiguration As System.Configuration.Configuration) As CLogonConfigSection
-        Return CType(CConfigSection(Of CLogonConfigSection).GetSection(aConfiguration, "logonSection"), CLogonConfigSection)
+        Return CConfigSection(Of CLogonConfigSection).GetSection(aConfiguration, "logonSection")
     End Function
 End Class

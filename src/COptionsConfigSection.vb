@@ -158,7 +158,7 @@ Public NotInheritable Class COptionsConfigSection
     ''' name the file registers for this section.
     ''' </summary>
     Public Shared Shadows Function GetSection(aConfiguration As System.Configuration.Configuration) As COptionsConfigSection
-        Return CType(CConfigSection(Of COptionsConfigSection).GetSection(aConfiguration, "optionsSection"), COptionsConfigSection)
+        Return CConfigSection(Of COptionsConfigSection).GetSection(aConfiguration, "optionsSection")
     End Function
 
     ''' <inheritdoc />

@@ -23,6 +23,6 @@ Public NotInheritable Class CR3ConfigSection
     ''' the file registers for this section.
     ''' </summary>
     Public Shared Shadows Function GetSection(aConfiguration As System.Configuration.Configuration) As CR3ConfigSection
-        Return CType(CConfigSection(Of CR3ConfigSection).GetSection(aConfiguration, "r3Section"), CR3ConfigSection)
+        Return CConfigSection(Of CR3ConfigSection).GetSection(aConfiguration, "r3Section")
     End Function
 End Class

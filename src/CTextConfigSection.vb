@@ -23,6 +23,6 @@ Public NotInheritable Class CTextConfigSection
     ''' name the file registers for this section.
     ''' </summary>
     Public Shared Shadows Function GetSection(aConfiguration As System.Configuration.Configuration) As CTextConfigSection
-        Return CType(CConfigSection(Of CTextConfigSection).GetSection(aConfiguration, "textSection"), CTextConfigSection)
+        Return CConfigSection(Of CTextConfigSection).GetSection(aConfiguration, "textSection")
     End Function
 End Class
