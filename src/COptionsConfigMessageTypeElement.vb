@@ -15,7 +15,7 @@ Public NotInheritable Class COptionsConfigMessageTypeElement
         m_Properties.Add(New ConfigurationProperty("value", GetType(MessageType), MessageType.Warning))
     End Sub
 
-    Protected Shared ReadOnly m_Properties As ConfigurationPropertyCollection
+    Private Shared ReadOnly m_Properties As ConfigurationPropertyCollection
 
     ''' <inheritdoc />
     Protected Overrides ReadOnly Property Properties() As ConfigurationPropertyCollection
