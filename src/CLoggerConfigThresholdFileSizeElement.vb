@@ -2,7 +2,7 @@ Imports System.Configuration
 Imports System.Runtime.InteropServices
 
 ''' <summary>
-''' Root file name element of thresholdFileSize element of the config file used by log4net.
+''' File size threshold element of an appender of the config file used by log4net.
 ''' </summary>
 <ComVisible(False)>
 Public NotInheritable Class CLoggerConfigThresholdFileSizeElement
